@@ -24,10 +24,8 @@ Public Module FilterTypes
             ' these characters already count literally, and brackets would be compared as text.
             If forLike Then
                 ' see Microsoft Knowledge Base Article - 423190
-                str = str.Replace("[", "[[]")
-                str = str.Replace("]", "[]]")
-                str = str.Replace("*", "[*]")
-                str = str.Replace("%", "[%]")
+                ' One pass, so the brackets added here are not escaped again.
+                str = System.Text.RegularExpressions.Regex.Replace(str, "[\[\]*%]", "[$0]")
             End If
             Return str
         End Function
