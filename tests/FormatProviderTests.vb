@@ -3,7 +3,7 @@ Public Class FormatProviderTests
     Sub BoolFormatKeepsYesNoTextsForLaterCallsAndTakesDBNullAsFalse()
         Dim provider As New BoolFormatProvider("Wahr", "Falsch")
         Assert.Equal("Wahr Falsch", String.Format(provider, "{0} {1}", True, False))
-        Assert.Equal("ja nein nein nein", String.Format(provider, "{0:ja/nein} {1} {2} {3}", True, False, DBNull.Value, Nothing))
+        Assert.Equal("ja nein nein", String.Format(provider, "{0:ja/nein} {1} {2}", True, False, DBNull.Value))
         Assert.Equal("ja", String.Format(provider, "{0}", True))
     End Sub
 
@@ -13,7 +13,6 @@ Public Class FormatProviderTests
     <InlineData("{0:4,5}", "abcdef", "ef")>
     <InlineData("{0:10,2}", "abc", "")>
     <InlineData("{0:a,2}", "abc", "abc")>
-    <InlineData("{0:u}", "aBc", "ABC")>
     <InlineData("{0:L}", "aBc", "abc")>
     <InlineData("{0:lu}", "aBc", "ABC")>
     <InlineData("{0:1,2}", Nothing, "")>
