@@ -29,7 +29,6 @@ Public Class DialogTests
 
         Find(Of RadioButton)(assistant, "rbProperties").Checked = True
         OnDialog(Of DNbyPropertiesSetup)(Sub(setup)
-                                              Dim visible As ListBox = Find(Of ListBox)(setup, "lbxAngezeigte")
                                               Find(Of TextBox)(setup, "LeadingText").Text = "N"
                                               Find(Of Button)(setup, "OkBtn").PerformClick()
                                           End Sub)
