@@ -6,7 +6,6 @@ Imports System.Text.RegularExpressions
 ''' the names that the documents table already holds.
 ''' </summary>
 Public Class GenerateFileName
-    Private Config As Configuration.ConfigClass
     Private _DLM As DLM
 
     Public DateinamenAssiConfig As Configuration.DateinamenAssiConfigClass
@@ -17,7 +16,6 @@ Public Class GenerateFileName
     Public PostfixList As New List(Of String)
 
     Public Sub New(ByVal Config As Configuration.ConfigClass, ByVal DLM As DLM)
-        Me.Config = Config
         _DLM = DLM
     End Sub
 
