@@ -863,7 +863,7 @@ Public Module FilterTypes
                         FilterStart = StartDate
                         FilterEnd = EndDate
                     Case PeriodType.Today
-                        FilterStart = Now.AddDays(-1)
+                        FilterStart = Now
                     Case PeriodType.LastWeek
                         FilterStart = Now.AddDays(-7)
                     Case PeriodType.LastMonth
@@ -875,9 +875,9 @@ Public Module FilterTypes
                 End Select
                 ' The pattern has no time part, so a relative start such as Now minus 7 days is
                 ' cut back to midnight of that day. Row filter date literals are written between #
-                ' signs in month/day/year order.
+                ' signs in month/day/year order, in the invariant culture: "/" and the Gregorian calendar.
                 Dim sFormat As String = "M/d/yyyy"
-                Dim sFrom As String = FilterStart.ToString(sFormat)
+                Dim sFrom As String = FilterStart.ToString(sFormat, Globalization.CultureInfo.InvariantCulture)
 
                 Dim sTo As String = Nothing
                 ' A Date compared with Nothing tests for Date.MinValue, so an unset end date gives
@@ -885,7 +885,7 @@ Public Module FilterTypes
                 If FilterEnd <> Nothing Then
                     ' One day is added and the upper bound below uses "<", so the whole end day is
                     ' included. For example, 3/1 to 3/5 becomes ">= #3/1/yyyy# AND < #3/6/yyyy#".
-                    sTo = FilterEnd.AddDays(1).ToString(sFormat)
+                    sTo = FilterEnd.AddDays(1).ToString(sFormat, Globalization.CultureInfo.InvariantCulture)
                 End If
 
                 If sTo Is Nothing Then

@@ -50,6 +50,13 @@ Public Class FilterTests
         Assert.Equal({"[alt]*.dft", "o'brien.asm", "welle.par"}, Selected(New FilterNumberField(status, 5, FilterNumberField.CompareType.NotEqual)))
         Dim fixedRange As New FilterDateField(DLM.FieldIDs.Custom, FilterDateField.PeriodType.Fixed, #3/1/2026#, #3/5/2026#)
         Assert.Equal({"o'brien.asm", "welle.par"}, Selected(fixedRange))
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
+        Try
+            Assert.Equal({"o'brien.asm", "welle.par"}, Selected(fixedRange))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Assert.Equal({"[alt]*.dft", "o'brien.asm", "welle.par"}, Selected(New FilterDateField(DLM.FieldIDs.Custom, FilterDateField.PeriodType.Fixed, #3/1/2026#, Nothing)))
         Assert.Equal({"100%.par", "welle.par"}, Selected(New FilterIn(DLM.FieldIDs.Filename, New List(Of String) From {"welle.par", "100%.par", "fehlt"})))
         Assert.Equal("", New FilterIn(DLM.FieldIDs.Filename, New List(Of String)).RowFilter(Table))
@@ -75,6 +82,16 @@ Public Class FilterTests
         Assert.Equal("FALSE", f(lacking))
         Assert.Equal("FALSE", New FilterDateField(DLM.FieldIDs.Custom, FilterDateField.PeriodType.Today).RowFilter(lacking))
         Assert.Empty(New DataView(lacking, f(lacking), "", DataViewRowState.CurrentRows).Cast(Of DataRowView)())
+    End Sub
+
+    <Fact>
+    Sub TodayLeavesOutYesterday()
+        Dim days As New DataTable()
+        days.Columns.Add(DLM.DFN(DLM.FieldIDs.Custom), GetType(Date))
+        days.Rows.Add(Today.AddHours(-1))
+        days.Rows.Add(Today)
+        Dim f As New FilterDateField(DLM.FieldIDs.Custom, FilterDateField.PeriodType.Today)
+        Assert.Equal({Today}, New DataView(days, f(days), "", DataViewRowState.CurrentRows).Cast(Of DataRowView)().Select(Function(r) CDate(r(0))))
     End Sub
 
     <Fact>
