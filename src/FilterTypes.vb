@@ -135,7 +135,8 @@ Public Module FilterTypes
                 If Last.Length > 0 Then
                     Lastsep = ", "
                 End If
-                If (Negated) Then
+                ' A negated OR of several parts keeps them plain, as "weder ... noch" negates them.
+                If Negated AndAlso Not (Combinator = CombinatorType.CombOr AndAlso Filters.Count > 1) Then
                     Last = Filter.NegatedDescription
                 Else
                     Last = Filter.Description
@@ -151,7 +152,7 @@ Public Module FilterTypes
                 If Negated Then
                     ' For a negated AND, the negated parts are joined with "oder" behind
                     ' "entweder", following NOT(A AND B) = NOT A OR NOT B. For a negated OR, the
-                    ' "weder ... noch" words are used instead of the plain operator.
+                    ' plain parts are joined with "weder ... noch" instead of the plain operator.
                     If Combinator = CombinatorType.CombAnd Then
                         Buffer = Config.trans.late(785, "entweder ") & Buffer
                         [Operator] = CombinatorDescription(CombinatorType.CombOr)

@@ -109,7 +109,8 @@ Public Class FilterTests
         Assert.Equal("A oder B", New FilterCombinator(parts(0), parts(1), CombinatorType.CombOr).Description)
         Assert.Equal("A", New FilterCombinator(parts(0), CombinatorType.CombOr).Description)
         Assert.Equal("entweder NOT (A), NOT (B) oder NOT (C)", New FilterCombinator(parts, CombinatorType.CombAnd).NegatedDescription)
-        Assert.Equal("weder NOT (A), NOT (B) noch NOT (C)", New FilterCombinator(parts, CombinatorType.CombOr).NegatedDescription)
+        Assert.Equal("weder A, B noch C", New FilterCombinator(parts, CombinatorType.CombOr).NegatedDescription)
+        Assert.Equal("NOT (A)", New FilterCombinator(parts(0), CombinatorType.CombOr).NegatedDescription)
         Assert.Equal("A, B und C", New FilterNegation(New FilterNegation(New FilterCombinator(parts, CombinatorType.CombAnd))).Description)
     End Sub
 
