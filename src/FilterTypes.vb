@@ -397,7 +397,7 @@ Public Module FilterTypes
                 If TypeOf Me.Value Is RelativeValue Then
                     val = (CType(Me.Value, RelativeValue)).FilterValue
                 Else
-                    val = CType(Me.Value, String)
+                    val = If(CType(Me.Value, String), "")
                 End If
 
 

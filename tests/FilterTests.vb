@@ -38,6 +38,7 @@ Public Class FilterTests
         Assert.Equal({"[alt]*.dft"}, Selected(Text(name, "[alt]*", FilterStringField.CompareType.BeginsWith)))
         Assert.Equal({"100%.par"}, Selected(Text(name, "%.", FilterStringField.CompareType.Contains)))
         Assert.Equal({"[alt]*.dft", "o'brien.asm"}, Selected(Text(name, ".par", FilterStringField.CompareType.NotContains)))
+        Assert.Equal(4, Selected(Text(name, Nothing, FilterStringField.CompareType.BeginsWith)).Length)
         Dim mine As New FilterStringField(DLM.FieldIDs.Freigegeben_von, FilterStringField.CurrentUserValue, FilterStringField.CompareType.Equal)
         Assert.Equal("[Freigegeben_von] = '" & Environment.UserName & "'", mine(Table))
     End Sub
