@@ -13,7 +13,13 @@ Public Class BoolFormatProvider
         If arg Is DBNull.Value Or arg Is Nothing Then
             tempbool = False
         Else
-            tempbool = CBool(arg)
+            Try
+                tempbool = CBool(arg)
+            Catch ex As InvalidCastException
+                ' Not a boolean, such as a date or text: formatted the default way.
+                If TypeOf arg Is IFormattable Then Return CType(arg, IFormattable).ToString(formatString, Globalization.CultureInfo.CurrentCulture)
+                Return arg.ToString()
+            End Try
         End If
 
         If Not formatString Is Nothing Then

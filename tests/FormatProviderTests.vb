@@ -5,6 +5,7 @@ Public Class FormatProviderTests
         Assert.Equal("Wahr Falsch", String.Format(provider, "{0} {1}", True, False))
         Assert.Equal("ja nein nein", String.Format(provider, "{0:ja/nein} {1} {2}", True, False, DBNull.Value))
         Assert.Equal("ja", String.Format(provider, "{0}", True))
+        Assert.Equal("ja Welle " & #3/1/2026#.ToString("d"), String.Format(provider, "{0} {1} {2:d}", True, "Welle", #3/1/2026#))
     End Sub
 
     <Theory>
