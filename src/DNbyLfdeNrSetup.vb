@@ -60,7 +60,8 @@ Public Class DNbyLfdeNrSetup
             Prefix.MaxLength = Convert.ToInt32(PrefixAnzahlStellen.Value)
 
             Prefix.Text = _DateinamenAssiConfig.LastPrefix
-            If Prefix.Text.Length > Prefix.MaxLength Then
+            ' A length of -1 (any prefix) keeps the stored "%".
+            If PrefixAnzahlStellen.Value >= 0 AndAlso Prefix.Text.Length > Prefix.MaxLength Then
                 Prefix.Text = Prefix.Text.Substring(0, Prefix.MaxLength)
             End If
             ' These throw if the stored values lie outside the current bounds of nFrom and nTo.
@@ -75,7 +76,7 @@ Public Class DNbyLfdeNrSetup
             Postfix.MaxLength = Convert.ToInt32(PostfixAnzahlStellen.Value)
 
             Postfix.Text = _DateinamenAssiConfig.LastPostfix
-            If Postfix.Text.Length > Postfix.MaxLength Then
+            If PostfixAnzahlStellen.Value >= 0 AndAlso Postfix.Text.Length > Postfix.MaxLength Then
                 Postfix.Text = Postfix.Text.Substring(0, Postfix.MaxLength)
             End If
 

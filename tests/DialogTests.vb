@@ -86,6 +86,18 @@ Public Class DialogTests
         Assert.Equal({"000", "CD"}, {saved.LfdNrFormat, saved.LastPrefix})
         Assert.Equal({100L, 150L}, {saved.FromValue, saved.ToValue})
         setup.Close()
+
+        Dim anyFix As New DateinamenAssiConfigClass()
+        anyFix.GetFromConfig(NewConfig())
+        anyFix.PrefixLength = -1
+        anyFix.LastPrefix = "%"
+        anyFix.PostfixLength = -1
+        anyFix.LastPostfix = "%"
+        Dim anySetup As New DNbyLfdeNrSetup(config, dlm, gf)
+        anySetup.DateinamenAssiConfig = anyFix
+        anySetup.Show()
+        Assert.Equal({"%", "%"}, {anySetup.DateinamenAssiConfig.LastPrefix, anySetup.DateinamenAssiConfig.LastPostfix})
+        anySetup.Close()
     End Sub
 
     <Fact>
