@@ -128,12 +128,24 @@ Public Class FlatButton
     End Sub
 
     Protected Overrides Sub OnMouseEnter(ByVal eventargs As System.EventArgs)
+        MyBase.OnMouseEnter(eventargs)
         ' Clearing Flat lets OnPaint fall back to the raised border.
         State = (State And Not System.Windows.Forms.ButtonState.Flat)
     End Sub
 
     Protected Overrides Sub OnMouseLeave(ByVal eventargs As System.EventArgs)
+        MyBase.OnMouseLeave(eventargs)
         State = (State Or System.Windows.Forms.ButtonState.Flat)
+    End Sub
+
+    Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
+        MyBase.OnEnabledChanged(e)
+        ' A disabled button is painted Inactive: greyed, and with no border.
+        If Enabled Then
+            State = (State And Not System.Windows.Forms.ButtonState.Inactive)
+        Else
+            State = (State Or System.Windows.Forms.ButtonState.Inactive)
+        End If
     End Sub
 
     Protected Overrides Sub OnMouseDown(ByVal mevent As System.Windows.Forms.MouseEventArgs)

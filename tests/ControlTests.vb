@@ -15,13 +15,19 @@ Public Class ControlTests
     Sub FlatButtonShowsNoBorderUntilTheMouseEntersAndSinksWhilePushed()
         Dim button As New FlatButton With {.Size = New Size(75, 23), .BackColor = Color.FromArgb(200, 200, 200)}
         Dim back As Integer = button.BackColor.ToArgb()
+        Dim entered As Integer = 0
+        AddHandler button.MouseEnter, Sub() entered += 1
         Dim flat As Bitmap = Paint(button)
         Assert.Equal(back, flat.GetPixel(0, 0).ToArgb())
         Assert.Equal(back, flat.GetPixel(74, 22).ToArgb())
 
         Raise(button, "OnMouseEnter", EventArgs.Empty)
+        Assert.Equal(1, entered)
         Dim raised As Bitmap = Paint(button)
         Assert.True(raised.GetPixel(0, 0).GetBrightness() > raised.GetPixel(74, 22).GetBrightness())
+        button.Enabled = False
+        Assert.Equal(back, Paint(button).GetPixel(0, 0).ToArgb())
+        button.Enabled = True
 
         Raise(button, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
         Dim sunken As Bitmap = Paint(button)
