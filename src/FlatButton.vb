@@ -103,8 +103,11 @@ Public Class FlatButton
             If ((State And ButtonState.Inactive) = ButtonState.Inactive) Then
                 ControlPaint.DrawStringDisabled(pevent.Graphics, Text, Font, crText, rectText, cf)
             Else
-                pevent.Graphics.DrawString(Text, Font, New SolidBrush(crText), rectText, cf)
+                Using textBrush As New SolidBrush(crText)
+                    pevent.Graphics.DrawString(Text, Font, textBrush, rectText, cf)
+                End Using
             End If
+            cf.Dispose()
         End If
 
         ' Later checks override earlier ones. Inactive comes last so a disabled button never gets
