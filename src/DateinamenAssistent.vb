@@ -142,6 +142,7 @@ Public Class DateinamenAssistent
             If dnbylfdnr.ShowDialog = DialogResult.OK Then
                 _DateinamenAssiConfig = dnbylfdnr.DateinamenAssiConfig
             End If
+            dnbylfdnr.Dispose()
             LabelFilename.Text = _gf.Filename
         ElseIf rbProperties.Checked Then
             ' With ungrouped running numbers no properties setup opens, and the label stays
@@ -152,6 +153,7 @@ Public Class DateinamenAssistent
                 If dnbypropsetup.ShowDialog = DialogResult.OK Then
                     _DateinamenAssiConfig = dnbypropsetup.DateinamenAssiConfig
                 End If
+                dnbypropsetup.Dispose()
                 LabelFilename.Text = _gf.Filename
             End If
         Else
