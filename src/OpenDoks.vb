@@ -59,6 +59,8 @@ Public Module OpenDoks
             _dlm.SQLExecute("", 6, "DLM_SE", Nothing)
         Catch ex As Exception
             Debug.WriteLine(Now & ": Fehler beim Lesen der " & DLM.Tables(6).Name & " Tabelle. Meldung: " & ex.Message)
+            ' Closing the connection also closes a reader that the error left open.
+            _dlm.SQLExecute("", 6, "DLM_SE", Nothing)
         End Try
         Return liste
     End Function
@@ -125,6 +127,7 @@ Public Module OpenDoks
             End If
         Catch ex As Exception
             Debug.WriteLine(Now & ": Fehler beim Lesen der " & DLM.Tables(6).Name & " Tabelle. Meldung: " & ex.Message)
+            _dlm.SQLExecute("", 6, "DLM_SE", Nothing)
             ' Any error reports Unknown, even if fields were filled before the failure.
             OpenDok.Status = OpenDoks.Status.Unknown
         End Try
