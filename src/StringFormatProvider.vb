@@ -1,7 +1,7 @@
 Public Class StringFormatProvider
     Implements IFormatProvider, ICustomFormatter
 
-    Public Function Format(ByVal format__1 As String, ByVal arg As Object, ByVal formatProvider As IFormatProvider) As String Implements ICustomFormatter.Format
+    Public Function Format(ByVal formatString As String, ByVal arg As Object, ByVal formatProvider As IFormatProvider) As String Implements ICustomFormatter.Format
         Dim result As String
         Dim sizeInfo As Integer
         Dim loc As Integer = 0
@@ -12,16 +12,14 @@ Public Class StringFormatProvider
             result = CType(arg, String)
         End If
 
-        If Not format__1 Is Nothing Then
-            format__1 = format__1.Trim.ToLower
+        If Not formatString Is Nothing Then
+            formatString = formatString.Trim.ToLower
 
 
-            If format__1.IndexOf(",") >= 0 Then
-                Dim formatArray As String() = format__1.Split(","c)
+            If formatString.IndexOf(",") >= 0 Then
+                Dim formatArray As String() = formatString.Split(","c)
                 Dim formatIdentLoc As Integer = 0
 
-                loc = 0
-                formatIdentLoc = 0
                 sizeInfo = result.Length
 
                 ' With three comma parts the first is skipped, so "x,2,3" and "2,3" both mean
@@ -51,9 +49,9 @@ Public Class StringFormatProvider
                 End Try
             End If
             ' Any "u" in the format wins over "l".
-            If format__1.IndexOf("u") >= 0 Then
+            If formatString.IndexOf("u") >= 0 Then
                 result = result.ToUpper
-            ElseIf format__1.IndexOf("l") >= 0 Then
+            ElseIf formatString.IndexOf("l") >= 0 Then
                 result = result.ToLower
             End If
         End If
