@@ -174,8 +174,7 @@ Public Module FilterTypes
 
         Public Overrides ReadOnly Property NegatedDescription() As String
             Get
-                Dim r1 As String = TheDescription(True)
-                Return r1
+                Return TheDescription(True)
             End Get
         End Property
 
@@ -805,15 +804,15 @@ Public Module FilterTypes
                                 Config.trans.late(775, " und dem ") & Me.EndDate.ToShortDateString
                         End If
                     Case PeriodType.Today
-                        Return Config.trans.late(778, "Heute") & "" & Buffer
+                        Return Config.trans.late(778, "Heute") & Buffer
                     Case PeriodType.LastWeek
-                        Return Config.trans.late(779, "Letzte 7 Tage") & "" & Buffer
+                        Return Config.trans.late(779, "Letzte 7 Tage") & Buffer
                     Case PeriodType.LastMonth
-                        Return Config.trans.late(780, "Letzter Monat") & "" & Buffer
+                        Return Config.trans.late(780, "Letzter Monat") & Buffer
                     Case PeriodType.LastYear
-                        Return Config.trans.late(781, "Letztes Jahr") & "" & Buffer
+                        Return Config.trans.late(781, "Letztes Jahr") & Buffer
                     Case Else
-                        Return Config.trans.late(238, "Unbekannt") & "" & Buffer
+                        Return Config.trans.late(238, "Unbekannt") & Buffer
                 End Select
             End Get
         End Property
