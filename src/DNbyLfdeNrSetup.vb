@@ -221,7 +221,7 @@ Public Class DNbyLfdeNrSetup
             Prefix.SelectedItem = "%"
         Else
             PrefixInfo.Text = trans.late(847, "mit ") + _
-                               (CType(PrefixAnzahlStellen.Value, Decimal)).ToString + _
+                               PrefixAnzahlStellen.Value.ToString + _
                                trans.late(848, " Stellen Prefix:")
             Prefix.Visible = True
             Dim help = ""
@@ -240,7 +240,6 @@ Public Class DNbyLfdeNrSetup
         Dim help As String = "0"
         cbRange.Items.Clear()
         cbRange.Items.Add(trans.late(836, "Benutzerdefiniert"))
-        help = "0"
         ZehnHochAnz = 1
 
         ' Only the length of the format text counts. For 8 characters help becomes "00,000,000"
@@ -279,7 +278,7 @@ Public Class DNbyLfdeNrSetup
             Postfix.SelectedItem = "%"
         Else
             PostfixInfo.Text = trans.late(852, "mit ") + _
-                               (CType(PostfixAnzahlStellen.Value, Decimal)).ToString + _
+                               PostfixAnzahlStellen.Value.ToString + _
                                trans.late(853, " Stellen Postfix:")
             Postfix.Visible = True
             Dim help = ""
