@@ -5,9 +5,9 @@ Public Class DNbyPropertiesSetup
         Public UserFriendlyName As String
         Public AssiConfigByColumns As Configuration.DNColumnConfig
 
-        Public Sub New(ByVal _C As Configuration.DNColumnConfig, ByVal _config As Configuration.ConfigClass)
+        Public Sub New(ByVal _Column As Configuration.DNColumnConfig, ByVal _config As Configuration.ConfigClass)
 
-            AssiConfigByColumns = _C
+            AssiConfigByColumns = _Column
             LeadingText = AssiConfigByColumns.TextBefore
             TrailingText = AssiConfigByColumns.TextAfter
             ' The custom field has no configured name and is shown as the running number.
@@ -134,16 +134,16 @@ Public Class DNbyPropertiesSetup
             ' Visible items are copied first, then hidden ones, each in list order, so the
             ' returned order is the column order in generated names. Visible is set from the list
             ' each item came from, not kept from the loaded value.
-            For Each __i As myItem In ListBoxMover.getVisible
-                Settings(i) = __i.ToConfig
+            For Each item As myItem In ListBoxMover.getVisible
+                Settings(i) = item.ToConfig
                 Settings(i).Visible = True
 
                 i += 1
 
             Next
 
-            For Each __i As myItem In ListBoxMover.getHidden
-                Settings(i) = __i.ToConfig
+            For Each item As myItem In ListBoxMover.getHidden
+                Settings(i) = item.ToConfig
                 Settings(i).Visible = False
 
                 i += 1
@@ -165,16 +165,16 @@ Public Class DNbyPropertiesSetup
             For Each c As Configuration.DNColumnConfig In Value
 
 
-                Dim _Config As New myItem(c, Config)
+                Dim item As New myItem(c, Config)
 
                 ' A column whose display name comes back empty is never added to the list, so
                 ' Setup leaves it out and OK writes TheColumns without it.
-                If _Config.UserFriendlyName.Length > 0 Then
+                If item.UserFriendlyName.Length > 0 Then
 
                     If c.Visible Then
-                        ListBoxMover.Add(_Config, True)
+                        ListBoxMover.Add(item, True)
                     Else
-                        ListBoxMover.Add(_Config, False)
+                        ListBoxMover.Add(item, False)
                     End If
 
                 End If
