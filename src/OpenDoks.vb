@@ -31,7 +31,7 @@ Public Module OpenDoks
         Dim stm As String
         Dim reader As SqlDataReader
         Dim FileNameFilter As String
-        Dim OpenDoks As OpenDoks.Info
+        Dim OpenDok As OpenDoks.Info
         Try
             If Not Filename Is Nothing Then
                 ' Doubling single quotes keeps the name inside the string literal, e.g.
@@ -47,13 +47,13 @@ Public Module OpenDoks
                 ' Resets every field to its default, so a value from the previous row never
                 ' carries over. Info is a structure, so Add stores a copy and reusing the
                 ' variable leaves earlier entries unchanged.
-                OpenDoks = Nothing
-                OpenDoks.Filename = CType(reader("filename"), String)
-                OpenDoks.Status = Status.Opened
-                OpenDoks.Timestamp = DLM.getDate(reader("EintragDB"), DateTime.MinValue)
-                OpenDoks.Username = CType(reader("Anwender"), String)
-                OpenDoks.Machine = CType(reader("Rechner"), String)
-                liste.Add(OpenDoks)
+                OpenDok = Nothing
+                OpenDok.Filename = CType(reader("filename"), String)
+                OpenDok.Status = Status.Opened
+                OpenDok.Timestamp = DLM.getDate(reader("EintragDB"), DateTime.MinValue)
+                OpenDok.Username = CType(reader("Anwender"), String)
+                OpenDok.Machine = CType(reader("Rechner"), String)
+                liste.Add(OpenDok)
             End While
             reader.Close()
             _dlm.SQLExecute("", 6, "DLM_SE", Nothing)
